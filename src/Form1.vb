@@ -63,10 +63,11 @@ Partial Public Class Form1
                 j = j + 1
             End If
         Next
-        ' The header box is ticked only when every row was flagged. Otherwise its state is left
-        ' unchanged.
+        ' The header box is ticked only when every row was flagged, and unticked otherwise.
         If rcount = j Then
             headerCheckBox.Checked = True
+        Else
+            headerCheckBox.Checked = False
         End If
         oProgBar.Close()
         If thongbao2 <> "" Then
@@ -191,8 +192,11 @@ Partial Public Class Form1
     Private Sub DataGridView1_CellValidating(sender As System.Object, e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridView1.CellValidating
         Dim i As Integer = 0
         Dim col As String = "NameBodies"
-        ' This runs for a cell in any column, but it only checks the row's name cell.
-        If DataGridView1.Rows(e.RowIndex).Cells(col).Value Is Nothing Then
+        ' This runs for a cell in any column, but it only checks the row's name: the text being
+        ' typed when the name cell itself is left, else the name already held.
+        Dim newName As Object = DataGridView1.Rows(e.RowIndex).Cells(col).Value
+        If e.ColumnIndex = DataGridView1.Columns(col).Index Then newName = e.FormattedValue
+        If newName Is Nothing OrElse Trim(newName.ToString()) = "" Then
             e.Cancel = True
             MessageBox.Show("Please type name.", "Autodesk Inventor Professional", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -201,7 +205,7 @@ Partial Public Class Form1
 
             If DataGridView1.Rows(i).Cells(col).Value IsNot Nothing Then
                 If i <> e.RowIndex _
-           AndAlso DataGridView1.Rows(e.RowIndex).Cells(col).Value.ToString() = DataGridView1.Rows(i).Cells(col).Value.ToString() Then
+           AndAlso newName.ToString() = DataGridView1.Rows(i).Cells(col).Value.ToString() Then
                     e.Cancel = True
 
                     MessageBox.Show("This name exist already. please type another.", "Autodesk Inventor Professional", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -145,10 +145,10 @@ Public Class Form1Tests
     Sub LeavingANameCellWithATakenOrNoNameKeepsTheUserThere()
         Using form = Shown("Plate2", "Rib", "Body_A_1"), boxes As New Boxes(form)
             Dim grid = form.DataGridView1
-            For Each committed In {"Plate2", Nothing}
+            For Each typed In {"Plate2", ""}
                 grid.CurrentCell = grid.Rows(1).Cells("NameBodies")
-                grid.CurrentCell.Value = committed
                 grid.BeginEdit(True)
+                grid.EditingControl.Text = typed
                 grid.CurrentCell = grid.Rows(2).Cells("NameBodies")
                 Assert.Equal(1, grid.CurrentCell.RowIndex)
             Next
