@@ -1,5 +1,5 @@
 Partial Public Class Form1
-    Dim test As Boolean = False
+    Dim escapePressed As Boolean = False
     Dim headerCheckBox As New System.Windows.Forms.CheckBox()
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Call them_checkbox_vao_tieu_de()
@@ -137,7 +137,7 @@ Partial Public Class Form1
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Escape Then
-            test = True
+            escapePressed = True
             ' Escape inside a cell's text editor is consumed here and never reaches the grid. The
             ' flag is set on every Escape.
             Dim box As DataGridViewTextBoxEditingControl = TryCast(Control.FromHandle(msg.HWnd), DataGridViewTextBoxEditingControl)
@@ -184,7 +184,7 @@ Partial Public Class Form1
 
     Private Sub DataGridView1_CurrentCellDirtyStateChanged(sender As System.Object, e As System.EventArgs) Handles DataGridView1.CurrentCellDirtyStateChanged
         ' Once Escape has been pressed, every dirty cell is committed at once.
-        If test Then
+        If escapePressed Then
             DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End If
 
