@@ -91,7 +91,6 @@ Partial Public Class Form1
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Dim j As Integer = 0
-        Dim k As Integer = 0
         Dim Part As Inventor.PartDocument
         Part = Globals.g_inventorApplication.ActiveDocument
         Dim partDef = Part.ComponentDefinitions.Item(1)
@@ -102,9 +101,8 @@ Partial Public Class Form1
                 j = j + 1
             End If
         Next
-        k = j
         ' At least one ticked row is required before any rename is attempted.
-        If k = 0 Then
+        If j = 0 Then
             MessageBox.Show("Please tick bodies need rename.", "Autodesk Inventor Professional", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -116,7 +114,7 @@ Partial Public Class Form1
 
                 ' STT holds the 1-based body index written in Load, so the lookup below does not
                 ' depend on the row's position.
-                a = DataGridView1.Rows(i).Cells("STT").Value.ToString()
+                a = DataGridView1.Rows(i).Cells("STT").Value
 
                 Dim oItem = partDef.SurfaceBodies.Item(a)
 
@@ -163,8 +161,7 @@ Partial Public Class Form1
         ' over the one set below.
         DataGridView1.EndEdit()
         For Each datagridviewRow As DataGridViewRow In DataGridView1.Rows
-            Dim dataGridViewCheckBoxCell As DataGridViewCheckBoxCell = TryCast(datagridviewRow.Cells("CheckBodies"), DataGridViewCheckBoxCell)
-            dataGridViewCheckBoxCell.Value = headerCheckBox.Checked
+            datagridviewRow.Cells("CheckBodies").Value = headerCheckBox.Checked
         Next
     End Sub
     Private Sub DataGridView_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
